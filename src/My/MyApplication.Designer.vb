@@ -1,0 +1,22 @@
+Namespace My
+
+    Partial Friend Class MyApplication
+
+        Public Sub New()
+            MyBase.New(Global.Microsoft.VisualBasic.ApplicationServices.AuthenticationMode.Windows)
+            Me.IsSingleInstance = False
+            Me.EnableVisualStyles = True
+            Me.SaveMySettingsOnExit = False
+            Me.ShutdownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
+        End Sub
+
+        Protected Overrides Sub OnCreateMainForm()
+            Try
+                Me.MainForm = Global.USOS.MainForm
+                My.Forms.MainForm.llenar_combo()
+            Catch ex As Exception
+                MessageBox.Show("Error occurred: " & ex.Message)
+            End Try
+        End Sub
+    End Class
+End Namespace

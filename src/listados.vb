@@ -1,0 +1,6 @@
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.Shared
+
+Public Class listados
+
+End Class
