@@ -73,7 +73,7 @@ Public Class usosRangoYear_HORAS_ACT
 
         sql = "SELECT A.ID, A.NOMBRE FROM ACTIVIDADES@REAL A WHERE TIPO IN (0,2,5) ORDER BY A.NOMBRE"
         Debug.WriteLine(sql)
-        data_ = Accesos.ConsultaSQL(sql)
+        data_ = USOSLogIn.ConsultaSQL(sql)
         numreg = data_.Select.Length
         Debug.WriteLine(sql)
         ' ReDim gives bounds 0 to numreg, which is one slot more than the query rows. Slot 0 holds

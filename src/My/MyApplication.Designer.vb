@@ -12,8 +12,7 @@ Namespace My
 
         Protected Overrides Sub OnCreateMainForm()
             Try
-                Me.MainForm = Global.USOS.MainForm
-                My.Forms.MainForm.llenar_combo()
+                Me.MainForm = Global.USOS.USOSLogIn
             Catch ex As Exception
                 MessageBox.Show("Error occurred: " & ex.Message)
             End Try
