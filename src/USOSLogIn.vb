@@ -37,7 +37,7 @@ Public Class USOSLogIn
                 End If
 
                 ' Se abre el formulario principal si la cuenta es correcta
-                frmMain = New MainForm
+                frmMain = MainForm
                 Me.Visible = False
                 frmMain.ShowDialog()
 
@@ -157,7 +157,7 @@ L0:     MainForm.controlErrores(Err)
     Private Sub Form_KeyPress(ByVal KeyAscii As String)
 
         If KeyAscii = Chr(13) Then
-            SendKeys.Send("{TAB}")
+            Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
 
     End Sub

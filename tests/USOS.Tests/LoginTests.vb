@@ -1,0 +1,75 @@
+Imports System.Reflection
+
+Public Class LoginTests
+
+    <Fact>
+    Public Sub TheStartOpensTheLoginWindowWhichReadsGeSportIni()
+        Ui.Run(Sub()
+                   Dim ruta As String = IO.Path.Combine(Application.StartupPath, "GeSport.ini")
+                   Dim original As String = IO.File.ReadAllText(ruta)
+                   Try
+                       IO.File.WriteAllText(ruta, "[Impresoras]" & vbCrLf & "Instalacion=2" & vbCrLf & "Actividad=7" & vbCrLf)
+                       Accesos.gnINSTALACION = 0
+                       Accesos.gnACTIVIDAD = 0
+                       Dim app As New Global.USOS.My.MyApplication()
+                       GetType(Global.USOS.My.MyApplication).GetMethod("OnCreateMainForm", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(app, Nothing)
+                       Dim primera As Form = CType(GetType(Global.USOS.My.MyApplication).GetProperty("MainForm", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(app), Form)
+                       Assert.IsType(Of USOSLogIn)(primera)
+                       primera.Show()
+                       Assert.Equal(2, Accesos.gnINSTALACION)
+                       Assert.Equal(7, Accesos.gnACTIVIDAD)
+                       primera.Close()
+                   Finally
+                       IO.File.WriteAllText(ruta, original)
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AValidUserLogsInAndTheMainWindowShowsTheirName()
+        Ui.Run(Sub()
+                   Dim login As USOSLogIn = Global.USOS.My.MyProject.Forms.USOSLogIn
+                   login.Show()
+                   login.userTextBox.Text = "tecnico"
+                   login.passTextBox.Text = "usos"
+                   Dim usuario As String = Nothing
+                   Using m As New Modales(Sub(f)
+                                              usuario = CType(f, MainForm).UsuarioLabel.Text
+                                              f.Close()
+                                          End Sub)
+                       login.acptButton.PerformClick()
+                   End Using
+                   Assert.Equal("Usuario: TECNICO", usuario)
+                   Assert.True(login.IsDisposed OrElse Not login.Visible)
+               End Sub)
+    End Sub
+
+    <Theory>
+    <InlineData("", "", "Nombre y contraseña necesarios")>
+    <InlineData("TECNICO", "mala", "Nombre o contraseña incorrecto")>
+    <InlineData("INVITADO", "usos", "Usuario sin permisos")>
+    Public Sub ALoginThatFailsSaysWhy(ByVal nombre As String, ByVal clave As String, ByVal mensaje As String)
+        Ui.Run(Sub()
+                   Dim login As USOSLogIn = Global.USOS.My.MyProject.Forms.USOSLogIn
+                   login.Show()
+                   login.userTextBox.Text = nombre
+                   login.passTextBox.Text = clave
+                   login.acptButton.PerformClick()
+                   Assert.Equal(mensaje, login.textLabel.Text)
+                   Assert.True(login.Visible)
+                   login.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EnterInTheNameBoxMovesToThePasswordBox()
+        Ui.Run(Sub()
+                   Dim login As USOSLogIn = Global.USOS.My.MyProject.Forms.USOSLogIn
+                   login.Show()
+                   login.userTextBox.Focus()
+                   Ui.Tecla(login.userTextBox, ChrW(13))
+                   Assert.Same(login.passTextBox, login.ActiveControl)
+                   login.Close()
+               End Sub)
+    End Sub
+End Class
