@@ -16,7 +16,7 @@ Public Class Editar
         actividadComboBox.Text = actividad
         monitorComboBox.Text = monitor
         asistenciaNumericTextBox.Text = asistencia
-        fechaDateTimePicker.Text = fecha
+        fechaDateTimePicker.Value = Date.Parse(fecha)
         horaDateTimePicker.Text = hora
         'Capturamos los valores de los controles para los joins de tabla
         act = actividadComboBox.SelectedValue.ToString

@@ -90,12 +90,13 @@ Public Class MainForm
 
 
         If USOSLogIn.gnGRUPOSALA = True Then
+            If sql <> "" Then sql = sql & " UNION "
             sql = sql & "SELECT fecha,idactiv,codinstalacion,asistencia,idmonitor FROM USOS " & _
                         " WHERE Codinstalacion=" & gnINSTALACION & " AND TO_CHAR(fecha,'DD/MM/YYYY')=TO_CHAR(SYSDATE,'DD/MM/YYYY') AND asistencia=0 AND idactiv in (29, 16)"
         End If
 
         If USOSLogIn.gnGRUPOAGUA = True Then
-            If USOSLogIn.gnGRUPOSALA = True Then sql = sql & " UNION "
+            If sql <> "" Then sql = sql & " UNION "
             sql = sql & "SELECT fecha,idactiv,codinstalacion,asistencia,idmonitor FROM USOS " & _
            " WHERE Codinstalacion=" & gnINSTALACION & " AND TO_CHAR(fecha,'DD/MM/YYYY')=TO_CHAR(SYSDATE,'DD/MM/YYYY') AND asistencia=0 AND idactiv in (12,13,30)"
         End If
@@ -105,7 +106,7 @@ Public Class MainForm
             ' already written a SELECT. UNION also removes identical rows. Id 16 matches both the
             ' SALA set and the ACTDIR set, because ACTDIR excludes only 12, 13, 29 and 30. Such a
             ' row is listed once.
-            If USOSLogIn.gnGRUPOSALA = True Or USOSLogIn.gnGRUPOAGUA = True Then sql = sql & " UNION "
+            If sql <> "" Then sql = sql & " UNION "
             sql = sql & "SELECT fecha,idactiv,codinstalacion,asistencia,idmonitor FROM USOS " & _
                         " WHERE Codinstalacion=" & gnINSTALACION & " AND TO_CHAR(fecha,'DD/MM/YYYY')=TO_CHAR(SYSDATE,'DD/MM/YYYY') " & _
                         "AND asistencia=0 AND idactiv not in (12,13,29,30)"

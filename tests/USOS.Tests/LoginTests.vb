@@ -28,19 +28,11 @@ Public Class LoginTests
     <Fact>
     Public Sub AValidUserLogsInAndTheMainWindowShowsTheirName()
         Ui.Run(Sub()
-                   Dim login As USOSLogIn = Global.USOS.My.MyProject.Forms.USOSLogIn
-                   login.Show()
-                   login.userTextBox.Text = "tecnico"
-                   login.passTextBox.Text = "usos"
                    Dim usuario As String = Nothing
-                   Using m As New Modales(Sub(f)
-                                              usuario = CType(f, MainForm).UsuarioLabel.Text
-                                              f.Close()
-                                          End Sub)
-                       login.acptButton.PerformClick()
-                   End Using
+                   Ui.Sesion("tecnico", Sub(main, m) usuario = main.UsuarioLabel.Text)
                    Assert.Equal("Usuario: TECNICO", usuario)
-                   Assert.True(login.IsDisposed OrElse Not login.Visible)
+                   Dim login As USOSLogIn = Global.USOS.My.MyProject.Forms.USOSLogIn
+                   Assert.False(login.Visible)
                End Sub)
     End Sub
 
