@@ -12,6 +12,6 @@ Public Class usosActHora
 
     Private Sub AceptarButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AceptarButton.Click
         ' The item text itself is passed on, so renaming an entry changes the argument.
-        MainForm.usosActividadHora(ComboBox.SelectedItem.ToString)
+        MainForm.usosActividadHora(ComboBox.Text)
     End Sub
 End Class

@@ -113,14 +113,16 @@ Namespace Oracle.DataAccess.Client
         Public ReadOnly Parameters As New OracleParameterCollection()
         Private Shared ReadOnly Palabra As New Regex("\G\w+")
         Private Shared ReadOnly Enlace As New Regex("\G(\w+)@\w+")
+        Private Shared ReadOnly Numero As New Regex("\G\d+(?=[A-Za-z_])(?![eE][+-]?\d)(?![fFdD]\b)")
 
         Public Sub New(ByVal cmdText As String, ByVal conn As OracleConnection)
             CommandText = cmdText
             Connection = conn
         End Sub
 
-        ' Builds the MariaDB command: NVARCHAR2 becomes VARCHAR2, name@LINK becomes name, and each
-        ' :name placeholder becomes a bound parameter, by name with BindByName, else by position.
+        ' Builds the MariaDB command: NVARCHAR2 becomes VARCHAR2, name@LINK becomes name, a number
+        ' run into a word is split from it, and each :name placeholder becomes a bound parameter,
+        ' by name with BindByName, else by position. Quoted text is left as it is.
         Friend Function ToMySql() As MySqlCommand
             Dim sql As New StringBuilder()
             Dim cmd As New MySqlCommand()
@@ -151,7 +153,18 @@ Namespace Oracle.DataAccess.Client
                     i += 1 + nombre.Length
                 Else
                     Dim m As Match = Nothing
-                    If i = 0 OrElse Not (Char.IsLetterOrDigit(texto(i - 1)) OrElse texto(i - 1) = "_"c) Then m = Enlace.Match(texto, i)
+                    Dim inicio As Boolean = i = 0 OrElse Not (Char.IsLetterOrDigit(texto(i - 1)) OrElse texto(i - 1) = "_"c OrElse texto(i - 1) = "."c)
+                    If inicio AndAlso Char.IsDigit(c) Then
+                        ' Oracle ends a number at the first letter (29GROUP is 29 GROUP); MariaDB
+                        ' would read 29GROUP as a name.
+                        m = Numero.Match(texto, i)
+                        If m.Success Then
+                            sql.Append(m.Value & " ")
+                            i += m.Length
+                            Continue While
+                        End If
+                    End If
+                    If inicio Then m = Enlace.Match(texto, i)
                     If m IsNot Nothing AndAlso m.Success Then
                         sql.Append(m.Groups(1).Value)
                         i += m.Length
