@@ -62,6 +62,7 @@ Partial Class usosRangoYear_AD
         '
         'ComboAño
         '
+        Me.ComboAño.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboAño.FormattingEnabled = True
         Me.ComboAño.Location = New System.Drawing.Point(152, 39)
         Me.ComboAño.Name = "ComboAño"
@@ -70,6 +71,7 @@ Partial Class usosRangoYear_AD
         '
         'ComboCambio
         '
+        Me.ComboCambio.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboCambio.FormattingEnabled = True
         Me.ComboCambio.Location = New System.Drawing.Point(152, 115)
         Me.ComboCambio.Name = "ComboCambio"

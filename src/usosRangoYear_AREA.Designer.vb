@@ -52,6 +52,7 @@ Partial Class usosRangoYear_AREA
       '
       'ComboAño
       '
+      Me.ComboAño.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
       Me.ComboAño.FormattingEnabled = True
       Me.ComboAño.Location = New System.Drawing.Point(168, 56)
       Me.ComboAño.Name = "ComboAño"
@@ -189,6 +190,7 @@ Partial Class usosRangoYear_AREA
       '
       'ComboAñoCambio
       '
+      Me.ComboAñoCambio.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
       Me.ComboAñoCambio.FormattingEnabled = True
       Me.ComboAñoCambio.Location = New System.Drawing.Point(168, 105)
       Me.ComboAñoCambio.Name = "ComboAñoCambio"

@@ -192,6 +192,7 @@ Partial Class usosRangoYear_HORAS
         '
         'ComboAñoCambio
         '
+        Me.ComboAñoCambio.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboAñoCambio.FormattingEnabled = True
         Me.ComboAñoCambio.Location = New System.Drawing.Point(146, 114)
         Me.ComboAñoCambio.Name = "ComboAñoCambio"
@@ -209,6 +210,7 @@ Partial Class usosRangoYear_HORAS
         '
         'ComboAño
         '
+        Me.ComboAño.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboAño.FormattingEnabled = True
         Me.ComboAño.Location = New System.Drawing.Point(146, 65)
         Me.ComboAño.Name = "ComboAño"

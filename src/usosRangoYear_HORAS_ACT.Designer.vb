@@ -53,6 +53,7 @@ Partial Class usosRangoYear_HORAS_ACT
         '
         'ComboAñoCambio
         '
+        Me.ComboAñoCambio.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboAñoCambio.FormattingEnabled = True
         Me.ComboAñoCambio.Location = New System.Drawing.Point(177, 147)
         Me.ComboAñoCambio.Name = "ComboAñoCambio"
@@ -70,6 +71,7 @@ Partial Class usosRangoYear_HORAS_ACT
         '
         'ComboAño
         '
+        Me.ComboAño.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboAño.FormattingEnabled = True
         Me.ComboAño.Location = New System.Drawing.Point(177, 98)
         Me.ComboAño.Name = "ComboAño"

@@ -53,6 +53,7 @@ Partial Class usosRangoYear_NOAD
         '
         'ComboAño
         '
+        Me.ComboAño.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboAño.FormattingEnabled = True
         Me.ComboAño.Location = New System.Drawing.Point(168, 45)
         Me.ComboAño.Name = "ComboAño"
@@ -208,6 +209,7 @@ Partial Class usosRangoYear_NOAD
         '
         'ComboCambio
         '
+        Me.ComboCambio.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboCambio.FormattingEnabled = True
         Me.ComboCambio.Location = New System.Drawing.Point(162, 114)
         Me.ComboCambio.Name = "ComboCambio"

@@ -10,7 +10,8 @@ INSERT INTO USUARIOSINSTALACIONES VALUES (1, 1), (1, 2), (2, 1), (3, 1), (4, 1),
 INSERT INTO GRUPOUSOS VALUES (1, 1), (2, 2), (3, 3), (4, 4);
 INSERT INTO ACTIVIDADES VALUES
   (12, 'BAÑO PG', '0', 0), (13, 'BAÑO PP', '0', 0), (16, 'SALA LIBRE', '1', 0),
-  (29, 'SALA', '1', 0), (30, 'SPA', '0', 0), (40, 'PILATES', '1', 2), (41, 'AQUAGYM', '0', 5);
+  (29, 'SALA', '1', 0), (30, 'SPA', '0', 0), (40, 'PILATES', '1', 2), (41, 'AQUAGYM', '0', 5),
+  (42, 'SPINNING', '1', 1);
 INSERT INTO Horarios.Trabajador VALUES (2003, 1, 'SIN ASIGNAR', 0), (2010, 1, 'ANA', 1), (2011, 2, 'LUIS', 1);
 INSERT INTO ABONADOS VALUES
   (1, 1, 'Marta', 'Gil Pardo'), (1, 2, 'Jon', 'Ruiz Sanz'), (1, 3, 'Eva', 'Mora Diez'), (2, 1, 'Iker', 'Sola Vega');

@@ -54,24 +54,24 @@ Public Module Ui
     ''' Logs the user in (password usos) through the login window, and runs the body on the main
     ''' window while it is shown; the main window is closed after it.
     ''' </summary>
-    Public Function Sesion(ByVal usuario As String, ByVal cuerpo As Action(Of MainForm, Modales)) As Modales
+    Public Function Sesion(ByVal usuario As String, ByVal cuerpo As Action(Of MainForm, Modales), Optional ByVal m As Modales = Nothing) As Modales
         Dim login As USOSLogIn = Global.USOS.My.MyProject.Forms.USOSLogIn
         login.Show()
         login.userTextBox.Text = usuario
         login.passTextBox.Text = "usos"
-        Dim m As New Modales()
+        Dim propio As Boolean = m Is Nothing
+        If propio Then m = New Modales()
         Dim abierta As Boolean = False
-        Using m
-            m.Al(Of MainForm)(Sub(f)
-                                  abierta = True
-                                  Try
-                                      cuerpo(f, m)
-                                  Finally
-                                      f.Close()
-                                  End Try
-                              End Sub)
-            login.acptButton.PerformClick()
-        End Using
+        m.Al(Of MainForm)(Sub(f)
+                              abierta = True
+                              Try
+                                  cuerpo(f, m)
+                              Finally
+                                  f.Close()
+                              End Try
+                          End Sub)
+        login.acptButton.PerformClick()
+        If propio Then m.Dispose()
         Assert.True(abierta, "The main window did not open: " & String.Join(" | ", m.Mensajes))
         Return m
     End Function
