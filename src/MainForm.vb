@@ -524,7 +524,7 @@ L0:     controlErrores(Err)
     End Sub
 
     'Abre la ventana de edición al hacer la doble pulsación. Igual que lo que hace Editarbuton por separado
-    Private Sub tablaDataGridView_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles tablaDataGridView.CellContentDoubleClick
+    Private Sub tablaDataGridView_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles tablaDataGridView.CellDoubleClick
         Dim fila As DataGridViewRow
         Dim formedi As USOS.Editar
         Dim actividad, monitor, asistencia, hora, fecha As String

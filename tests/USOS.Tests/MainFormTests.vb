@@ -158,7 +158,7 @@ Public Class MainFormTests
                                                             End Sub)
                                             Dim grid As DataGridView = CType(Ui.Control(main, "tablaDataGridView"), DataGridView)
                                             grid.Rows(0).Selected = True
-                                            Ui.Evento(grid, "OnCellContentDoubleClick", New DataGridViewCellEventArgs(2, 0))
+                                            Ui.Evento(grid, "OnCellDoubleClick", New DataGridViewCellEventArgs(2, 0))
                                             Assert.True(abierto)
                                         End Sub)
                    Assert.Equal(10, CInt(Db.Valor("SELECT ASISTENCIA FROM USOS")))

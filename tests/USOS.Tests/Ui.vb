@@ -93,7 +93,7 @@ Public Module Ui
 
     ''' <summary>Raises a key press on a control, as the keyboard does.</summary>
     Public Sub Tecla(ByVal c As Control, ByVal k As Char)
-        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {New KeyPressEventArgs(k)})
+        Evento(c, "OnKeyPress", New KeyPressEventArgs(k))
     End Sub
 
     ''' <summary>Empties the tables that the tests fill; the seed stays.</summary>
