@@ -39,45 +39,19 @@ Public Class OtherVersionTests
         Return Informe.Ordenadas(f.Select(Function(x) x.Replace("{Y}", CStr(Y)).Replace("{Y-1}", CStr(Y - 1))).ToArray())
     End Function
 
-    <Fact>
-    Public Sub UsosRangoYearAdComparesTheRoundedAveragesOfTwoYears()
+    <Theory>
+    <InlineData("usosRangoYear_AD", "ComboCambio", "aceptar_btn", "usosActividadDirigida.rpt", "BAÑO PG MARZO 7 {Y}|SALA MARZO 15 {Y}|SALA MARZO -12 {Y-1}|SPINNING JUNIO 8 {Y}|SPINNING JUNIO -5 {Y-1}")>
+    <InlineData("usosRangoYear_NOAD", "ComboCambio", "btnAceptar", "usosActividadNoDirigida.rpt", "BAÑO PG MARZO 7 {Y}|SALA MARZO 30 {Y}|SALA MARZO -12 {Y-1}|SPINNING JUNIO 8 {Y}|SPINNING JUNIO -5 {Y-1}")>
+    <InlineData("usosRangoYear_AREA", "ComboAñoCambio", "BtnAceptar", "usosArea.rpt", "AGUA MARZO 7 {Y}|SECO JUNIO 8 {Y}|SECO JUNIO -5 {Y-1}|SECO MARZO 30 {Y}|SECO MARZO -12 {Y-1}")>
+    <InlineData("usosRangoYear_HORAS", "ComboAñoCambio", "BtnAceptar", "usosFranjaHoraria.rpt", "09 MARZO 30 {Y}|09 MARZO -12 {Y-1}|18 JUNIO 8 {Y}|18 JUNIO -5 {Y-1}|18 MARZO 7 {Y}")>
+    Public Sub AYearComparisonStagesBothYearsForTheTickedMonths(ByVal pantalla As String, ByVal cambio As String, ByVal boton As String, ByVal rpt As String, ByVal esperadas As String)
         Ui.Run(Sub()
                    Datos()
-                   Dim f As New usosRangoYear_AD()
-                   Dim inf As Informe = Comparar(f, "ComboCambio", "aceptar_btn")
-                   Assert.Contains("usosActividadDirigida.rpt", inf.Contenido)
-                   Assert.Equal(Filas("BAÑO PG MARZO 7 {Y}", "SALA MARZO 15 {Y}", "SALA MARZO -12 {Y-1}", "SPINNING JUNIO 8 {Y}", "SPINNING JUNIO -5 {Y-1}"), inf.Filas)
+                   Dim f As Form = CType(Activator.CreateInstance(GetType(MainForm).Assembly.GetType("USOS." & pantalla)), Form)
+                   Dim inf As Informe = Comparar(f, cambio, boton)
+                   Assert.Contains(rpt, inf.Contenido)
+                   Assert.Equal(Filas(esperadas.Split("|"c)), inf.Filas)
                    Assert.True(f.IsDisposed)
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub UsosRangoYearNoAdComparesTheSumsOfTwoYears()
-        Ui.Run(Sub()
-                   Datos()
-                   Dim inf As Informe = Comparar(New usosRangoYear_NOAD(), "ComboCambio", "btnAceptar")
-                   Assert.Contains("usosActividadNoDirigida.rpt", inf.Contenido)
-                   Assert.Equal(Filas("BAÑO PG MARZO 7 {Y}", "SALA MARZO 30 {Y}", "SALA MARZO -12 {Y-1}", "SPINNING JUNIO 8 {Y}", "SPINNING JUNIO -5 {Y-1}"), inf.Filas)
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub UsosRangoYearAreaComparesTheSumsPerAreaThroughTheMelnerel1View()
-        Ui.Run(Sub()
-                   Datos()
-                   Dim inf As Informe = Comparar(New usosRangoYear_AREA(), "ComboAñoCambio", "BtnAceptar")
-                   Assert.Contains("usosArea.rpt", inf.Contenido)
-                   Assert.Equal(Filas("AGUA MARZO 7 {Y}", "SECO JUNIO 8 {Y}", "SECO JUNIO -5 {Y-1}", "SECO MARZO 30 {Y}", "SECO MARZO -12 {Y-1}"), inf.Filas)
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub UsosRangoYearHorasComparesTheSumsPerHourOfTwoYears()
-        Ui.Run(Sub()
-                   Datos()
-                   Dim inf As Informe = Comparar(New usosRangoYear_HORAS(), "ComboAñoCambio", "BtnAceptar")
-                   Assert.Contains("usosFranjaHoraria.rpt", inf.Contenido)
-                   Assert.Equal(Filas("09 MARZO 30 {Y}", "09 MARZO -12 {Y-1}", "18 JUNIO 8 {Y}", "18 JUNIO -5 {Y-1}", "18 MARZO 7 {Y}"), inf.Filas)
                End Sub)
     End Sub
 

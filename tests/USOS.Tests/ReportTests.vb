@@ -13,47 +13,17 @@ Public Class ReportTests
         Db.Uso(New Date(2026, 3, 5, 9, 0, 0), 29, 2, 100, 2011)
     End Sub
 
-    Private Shared Function Boton(ByVal nombre As String) As Action(Of MainForm, Modales)
-        Return Sub(main, m) CType(Ui.Control(main, nombre), Button).PerformClick()
-    End Function
-
-    <Fact>
-    Public Sub UsosAreaStagesTheSumsPerAreaAndMonth()
+    <Theory>
+    <InlineData("usosAreaButton", "usosArea.rpt", "AGUA ENERO 7|AGUA MARZO 7|SECO JUNIO 11|SECO MARZO 30")>
+    <InlineData("usosActividadButton", "usosActividadDirigida.rpt", "BAÑO PG MARZO 7|BAÑO PP ENERO 4|PILATES JUNIO 6|SALA MARZO 15|SPA ENERO 3")>
+    <InlineData("usosActividadNoDirButton", "usosActividadNoDirigida.rpt", "BAÑO PG MARZO 7|BAÑO PP ENERO 4|PILATES JUNIO 11|SALA MARZO 30|SPA ENERO 3")>
+    <InlineData("usosFHorariaButton", "usosFranjaHoraria.rpt", "09 MARZO 30|10 ENERO 4|11 ENERO 3|18 JUNIO 11|18 MARZO 7")>
+    Public Sub AReportButtonStagesItsFiguresPerMonthWhileTheViewerIsOpen(ByVal boton As String, ByVal rpt As String, ByVal filas As String)
         Ui.Run(Sub()
                    Datos()
-                   Dim inf As Informe = Informe.Correr(Boton("usosAreaButton"))
-                   Assert.Contains("usosArea.rpt", inf.Contenido)
-                   Assert.Equal(Informe.Ordenadas("AGUA ENERO 7", "AGUA MARZO 7", "SECO JUNIO 11", "SECO MARZO 30"), inf.Filas)
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub UsosAdStagesTheRoundedAveragesPerActivityAndMonth()
-        Ui.Run(Sub()
-                   Datos()
-                   Dim inf As Informe = Informe.Correr(Boton("usosActividadButton"))
-                   Assert.Contains("usosActividadDirigida.rpt", inf.Contenido)
-                   Assert.Equal(Informe.Ordenadas("BAÑO PG MARZO 7", "BAÑO PP ENERO 4", "PILATES JUNIO 6", "SALA MARZO 15", "SPA ENERO 3"), inf.Filas)
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub UsosNoAdStagesTheSumsPerActivityAndMonth()
-        Ui.Run(Sub()
-                   Datos()
-                   Dim inf As Informe = Informe.Correr(Boton("usosActividadNoDirButton"))
-                   Assert.Contains("usosActividadNoDirigida.rpt", inf.Contenido)
-                   Assert.Equal(Informe.Ordenadas("BAÑO PG MARZO 7", "BAÑO PP ENERO 4", "PILATES JUNIO 11", "SALA MARZO 30", "SPA ENERO 3"), inf.Filas)
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub UsosHorasStagesTheSumsPerHourAndMonth()
-        Ui.Run(Sub()
-                   Datos()
-                   Dim inf As Informe = Informe.Correr(Boton("usosFHorariaButton"))
-                   Assert.Contains("usosFranjaHoraria.rpt", inf.Contenido)
-                   Assert.Equal(Informe.Ordenadas("09 MARZO 30", "10 ENERO 4", "11 ENERO 3", "18 JUNIO 11", "18 MARZO 7"), inf.Filas)
+                   Dim inf As Informe = Informe.Correr(Sub(main, m) CType(Ui.Control(main, boton), Button).PerformClick())
+                   Assert.Contains(rpt, inf.Contenido)
+                   Assert.Equal(Informe.Ordenadas(filas.Split("|"c)), inf.Filas)
                End Sub)
     End Sub
 

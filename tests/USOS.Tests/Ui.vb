@@ -95,18 +95,6 @@ Public Module Ui
     Public Sub Tecla(ByVal c As Control, ByVal k As Char)
         Evento(c, "OnKeyPress", New KeyPressEventArgs(k))
     End Sub
-
-    ''' <summary>Empties the tables that the tests fill; the seed stays.</summary>
-    Public Sub Limpiar()
-        Ejecutar("DELETE FROM USOS")
-        Ejecutar("DELETE FROM LISUSOSACT")
-        Ejecutar("DELETE FROM LIST_ETIQUETAS")
-        Accesos.gnINSTALACION = 1
-    End Sub
-
-    Public Sub Uso(ByVal fecha As Date, ByVal idactiv As Integer, ByVal centro As Integer, ByVal asistencia As Integer, ByVal monitor As Integer)
-        Ejecutar("INSERT INTO USOS (FECHA, IDACTIV, CODINSTALACION, ASISTENCIA, IDMONITOR, CODUSUARIO, FECHAINTRO) VALUES (:f, :a, :c, :n, :m, 1, SYSDATE)", fecha, idactiv, centro, asistencia, monitor)
-    End Sub
 End Module
 
 ''' <summary>
