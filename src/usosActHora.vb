@@ -6,7 +6,7 @@ Public Class usosActHora
         ComboBox.Items.Add("BAÑO PP")
         ComboBox.Items.Add("SPA")
         ComboBox.Items.Add("AD")
-        ' Preselecting the first entry keeps SelectedItem set if Aceptar is clicked straight away.
+        ' Preselecting the first entry gives the combo its text if Aceptar is clicked straight away.
         ComboBox.SelectedIndex = 0
     End Sub
 
