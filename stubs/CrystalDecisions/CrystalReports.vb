@@ -8,14 +8,13 @@ Namespace CrystalDecisions.CrystalReports.Engine
     Public Class ReportDocument
         Public FileName As String = ""
         Public RecordSelectionFormula As String = ""
-        Public LogonUser As String = ""
 
         Public Sub Load(ByVal filename As String)
             Me.FileName = filename
         End Sub
 
+        ' The report reads no database here.
         Public Sub SetDatabaseLogon(ByVal user As String, ByVal password As String)
-            LogonUser = user
         End Sub
     End Class
 
