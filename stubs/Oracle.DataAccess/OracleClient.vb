@@ -215,9 +215,9 @@ Namespace Oracle.DataAccess.Client
         Friend Inner As New MySqlDataAdapter()
         Private comando As OracleCommand
 
+        ' The MariaDB command is built at each Fill, once the parameters are in.
         Public Sub New(ByVal selectCommand As OracleCommand)
             comando = selectCommand
-            Inner.SelectCommand = comando.ToMySql()
         End Sub
 
         Public Function Fill(ByVal dataTable As DataTable) As Integer
