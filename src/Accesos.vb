@@ -8,7 +8,7 @@ Public Module Accesos
     Public oradb As String = "Data Source=(DESCRIPTION=" _
             & "(ADDRESS_LIST=(ADDRESS=(PROTOCOL=TCP)(HOST=203.0.113.10)(PORT=1521)))" _
             & "(CONNECT_DATA=(SERVER=DEDICATED)(SID=LIBRA)));" _
-            & "User Id=USUARIO;Password=CONTRASENA;"
+            & "User Id=" & Clave("Usuario") & ";Password=" & Clave("Password") & ";"
 
 
     Public gnINSTALACION As Integer
@@ -27,6 +27,14 @@ Public Module Accesos
         gnINSTALACION = CType(cPeriodo, Integer)
         gnACTIVIDAD = CType(nInicial, Integer)
     End Sub
+
+    ''' <summary>
+    ''' A database account's name or password, from the [BaseDatos] section of GeSport.ini beside
+    ''' the exe, so that none is written in the program.
+    ''' </summary>
+    Public Function Clave(ByVal nombre As String) As String
+        Return New ini(Application.StartupPath & "\GeSport.ini").GetString("BaseDatos", nombre, "")
+    End Function
 
     ''' <summary>
     ''' As a Byte, the code is limited to 0 to 255.

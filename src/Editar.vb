@@ -72,6 +72,7 @@ Public Class Editar
         ' An empty attendance stops here, before the changes are sent to the database.
         If (asistenciaNumericTextBox.Text.ToString = "") Then
             MsgBox("Introduzca un numero en Asistencia.")
+            DBACCESS.Close()
             Exit Sub
         End If
         objRow(0).Item("ASISTENCIA") = asistenciaNumericTextBox.Text.ToString

@@ -17,7 +17,7 @@ Public Class ImprimirEtiquetas
         nomFich = Application.StartupPath & "\RPT\Etiquetas.rpt"
         objRpt = New ReportDocument
         objRpt.Load(nomFich)
-        objRpt.SetDatabaseLogon("SIDECU1", "<DB_PASSWORD>")
+        objRpt.SetDatabaseLogon("SIDECU1", Clave("SIDECU1"))
         listados.rptViewer.ReportSource = objRpt
 
         ' Tags only this run's rows; the report filter and the delete below must use this same

@@ -64,12 +64,17 @@ Public Class MainForm
         ' The refill runs on every timer tick, after every edit and on every centre change.
         ' Clearing first stops rows from being duplicated.
         tablaDataGridView.Rows.Clear()
+        ' Rebinding moves each combo to its first item; the activity and monitor chosen are put
+        ' back while they are still listed.
+        Dim actividadElegida As Object = actividadComboBox.SelectedValue
+        Dim monitorElegido As Object = monitorComboBox.SelectedValue
 
         sql = "SELECT Id,Nombre FROM Actividades"
         ta_actividad = USOSLogIn.ConsultaSQL(sql)
         actividadComboBox.DataSource = ta_actividad
         actividadComboBox.DisplayMember = "Nombre"
         actividadComboBox.ValueMember = "Id"
+        If actividadElegida IsNot Nothing AndAlso ta_actividad.Select("Id = " & actividadElegida.ToString).Length > 0 Then actividadComboBox.SelectedValue = actividadElegida
 
         ' The second SELECT reads one existing Trabajador row only so that it produces exactly one
         ' row with id 0 labelled 'Sin monitor'. That row exists only while the referenced row
@@ -80,6 +85,7 @@ Public Class MainForm
         monitorComboBox.DataSource = ta_monitor
         monitorComboBox.DisplayMember = "Alias"
         monitorComboBox.ValueMember = "Trabajador_id"
+        If monitorElegido IsNot Nothing AndAlso ta_monitor.Select("Trabajador_id = " & monitorElegido.ToString).Length > 0 Then monitorComboBox.SelectedValue = monitorElegido
 
         sql = ""
         If USOSLogIn.gnGRUPOTEC = True Then
@@ -113,6 +119,8 @@ Public Class MainForm
 
         End If
 
+        ' A user in none of the four groups has no usos to list.
+        If sql = "" Then Exit Sub
         ' ORDER BY applies to the whole combined query, so the newest rows come first.
         sql = sql & " ORDER BY Fecha DESC"
         ta_con_usos = USOSLogIn.ConsultaSQL(sql)
@@ -122,16 +130,15 @@ Public Class MainForm
             ' A midnight value still prints its time, so linea(1) always exists. An AM/PM culture
             ' adds a third piece that is ignored.
             linea = dr("FECHA").ToString.Split(" "c)
-            ' The id must be present in ta_monitor: either an active worker of this centre or 0.
-            ' If it isn't, Select returns an empty array and filasMonitor(0) throws, which stops
-            ' the whole refill.
+            ' ta_monitor holds the active workers of this centre and 0. A monitor that is not
+            ' there, such as one no longer active, is shown with an empty name.
             filasMonitor = ta_monitor.Select("trabajador_id = " + dr("IDMONITOR").ToString)
             ' The same rule applies to activities. Every IDACTIV in Usos needs a matching Id in
             ' Actividades, or filasActividad(0) throws.
             filasActividad = ta_actividad.Select("id = " + dr("IDACTIV").ToString)
             ' The array order must match the grid's column order: fecha, hora, actividad,
             ' asistencia, monitor, idactiv, idmonitor. The last two columns are hidden.
-            Dim str1() As String = {linea(0), linea(1), filasActividad(0)("Nombre").ToString, dr("ASISTENCIA").ToString, filasMonitor(0)("Alias").ToString, dr("IDACTIV").ToString, dr("IDMONITOR").ToString}
+            Dim str1() As String = {linea(0), linea(1), filasActividad(0)("Nombre").ToString, dr("ASISTENCIA").ToString, If(filasMonitor.Length > 0, filasMonitor(0)("Alias").ToString, ""), dr("IDACTIV").ToString, dr("IDMONITOR").ToString}
             tablaDataGridView.Rows.Add(str1)
         Next
     End Sub
@@ -223,7 +230,7 @@ Public Class MainForm
         ConUsos.Close()
         Exit Sub
 L0:     controlErrores(Err)
-        Stop
+        If Debugger.IsAttached Then Stop
     End Sub
 
     'Función al pulsar el botón Editar. Comprueba que esté seleccionada la fila a editar y la introduce en la ventana Editar.
@@ -345,7 +352,7 @@ L0:     controlErrores(Err)
         reporte = New CrystalDecisions.CrystalReports.Engine.ReportDocument
 
         reporte.Load(Application.StartupPath & "\RPT\usosArea.rpt")
-        reporte.SetDatabaseLogon("SIDECU1", "DB_PASSWORD")
+        reporte.SetDatabaseLogon("SIDECU1", Clave("SIDECU1"))
         listados.rptViewer.ReportSource = reporte
 
         pDiscreteFields = New ParameterField
@@ -435,7 +442,7 @@ L0:     controlErrores(Err)
 
         reporte = New CrystalDecisions.CrystalReports.Engine.ReportDocument
         reporte.Load(Application.StartupPath & "\RPT\usosActividadDirigida.rpt")
-        reporte.SetDatabaseLogon("SIDECU1", "DB_PASSWORD")
+        reporte.SetDatabaseLogon("SIDECU1", Clave("SIDECU1"))
         listados.rptViewer.ReportSource = reporte
 
         pDiscreteFields = New ParameterField
@@ -516,8 +523,7 @@ L0:     controlErrores(Err)
 
     ''' <summary>
     ''' The interval is 30000 ms, so the grid and both combos are rebuilt every 30 seconds.
-    ''' Rebinding DataSource moves the activity and monitor choices back to their first item.
-    ''' Clearing the rows drops the grid selection.
+    ''' The activity and monitor chosen are kept. Clearing the rows drops the grid selection.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles refrescoTimer.Tick
         llenar_combo()
@@ -545,8 +551,9 @@ L0:     controlErrores(Err)
     End Sub
 
 
-    Sub controlErrores(ByVal tipoError)
-        MsgBox(tipoError)
+    ' Shared, so that the login window reports an error without making the main window.
+    Shared Sub controlErrores(ByVal tipoError)
+        MsgBox(tipoError.Description)
     End Sub
 
     ''' <summary>
@@ -610,7 +617,7 @@ L0:     controlErrores(Err)
 
         reporte = New CrystalDecisions.CrystalReports.Engine.ReportDocument
         reporte.Load(Application.StartupPath & "\RPT\usosActividadNoDirigida.rpt")
-        reporte.SetDatabaseLogon("SIDECU1", "DB_PASSWORD")
+        reporte.SetDatabaseLogon("SIDECU1", Clave("SIDECU1"))
         listados.rptViewer.ReportSource = reporte
         pDiscreteFields = New ParameterField
         pFields = New ParameterFields
@@ -668,7 +675,7 @@ L0:     controlErrores(Err)
 
         reporte = New CrystalDecisions.CrystalReports.Engine.ReportDocument
         reporte.Load(Application.StartupPath & "\RPT\usosFranjaHoraria.rpt")
-        reporte.SetDatabaseLogon("SIDECU1", "DB_PASSWORD")
+        reporte.SetDatabaseLogon("SIDECU1", Clave("SIDECU1"))
         listados.rptViewer.ReportSource = reporte
 
         pDiscreteFields = New ParameterField
@@ -773,7 +780,7 @@ L0:     controlErrores(Err)
 
         reporte = New CrystalDecisions.CrystalReports.Engine.ReportDocument
         reporte.Load(Selection2)
-        reporte.SetDatabaseLogon("SIDECU1", "DB_PASSWORD")
+        reporte.SetDatabaseLogon("SIDECU1", Clave("SIDECU1"))
         listados.rptViewer.ReportSource = reporte
 
         pDiscreteFields = New ParameterField
@@ -809,7 +816,7 @@ L0:     controlErrores(Err)
         reporte = New CrystalDecisions.CrystalReports.Engine.ReportDocument()
 
         reporte.Load(Selection)
-        reporte.SetDatabaseLogon("SIDECU1", "DB_PASSWORD")
+        reporte.SetDatabaseLogon("SIDECU1", Clave("SIDECU1"))
         listados.rptViewer.ReportSource = reporte
 
         Dim pDiscreteField1 As New ParameterField

@@ -65,7 +65,10 @@ Public Class USOSLogIn
         Return grid
         Exit Function
 L0:     MainForm.controlErrores(Err)
-        Stop
+        cnn.Close()
+        If Debugger.IsAttached Then Stop
+        ' After an error the caller gets an empty table: no rows found.
+        Return New DataTable
     End Function
 
     Private Function ConsultaSQLParametros(ByVal consulta As String, ByVal ParamArray parametros() As OracleParameter) As DataTable
@@ -84,7 +87,10 @@ L0:     MainForm.controlErrores(Err)
         Return grid
         Exit Function
 L0:     MainForm.controlErrores(Err)
-        Stop
+        cnn.Close()
+        If Debugger.IsAttached Then Stop
+        ' After an error the caller gets an empty table: no rows found.
+        Return New DataTable
     End Function
 
     Private Function ComprobarGrupo() As Boolean

@@ -78,7 +78,7 @@ Public Class usosRangoYear_AD
         meses_rec = Microsoft.VisualBasic.Left(meses, Len(meses) - 1)
 
         'CONEXION A LA BASE DE DATOS
-        LisActividad.SetDatabaseLogon("SIDECU1", "<DB_PASSWORD>")
+        LisActividad.SetDatabaseLogon("SIDECU1", Clave("SIDECU1"))
 
         listados.rptViewer.ReportSource = LisActividad
 

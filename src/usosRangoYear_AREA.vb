@@ -39,7 +39,7 @@ Public Class usosRangoYear_AREA
          Me.Close()
       Catch ex As Exception
          ' Err.Description reflects the exception caught here. Errors raised inside usosRangoAño
-         ' are handled by its On Error and never reach this point.
+         ' are raised again by its On Error handler and reach this point.
          MsgBox(Err.Description, MsgBoxStyle.Critical, "Informe")
       End Try
    End Sub
@@ -73,9 +73,8 @@ Public Class usosRangoYear_AREA
       sNombreInforme = Application.StartupPath & "\RPT\usosArea.rpt"
       'Creando el objeto informe
       Dim myreport As New ReportDocument
-      ' From here on, any runtime error jumps to Errores, which just ends the method. The steps
-      ' after the failure, including the DELETE and Conexion.Close, do not run. The caller's Catch
-      ' does not see the error.
+      ' From here on, any runtime error jumps to Errores, which raises it again for the caller's
+      ' Catch. The steps after the failure, including the DELETE and Conexion.Close, do not run.
       On Error GoTo Errores
 
 
@@ -84,15 +83,15 @@ Public Class usosRangoYear_AREA
       meses = enero & febrero & marzo & abril & mayo & junio & julio & agosto & septiembre & octubre & noviembre & diciembre
       ' Drops the trailing comma left by the month pieces. For example, with January and March
       ' checked, meses is "1,3," and meses_rec is "1,3". If no month is checked, meses is empty,
-      ' so the length is -1 and Left raises an error. That error is handled by On Error, so no
-      ' report is shown.
+      ' so the length is -1 and Left raises an error. That error goes through Errores to the
+      ' caller, so no report is shown.
       meses_rec = Microsoft.VisualBasic.Left(meses, Len(meses) - 1)
 
 
       ' Cargamos informe
       myreport.Load(sNombreInforme)
       'Creamos conexion
-      myreport.SetDatabaseLogon("MELNEREL1", "<db_password>")
+      myreport.SetDatabaseLogon("MELNEREL1", Clave("MELNEREL1"))
       'Conectamos con Form_Visor
       Listados.rptViewer.ReportSource = myreport
       ' Generamos numero aleatorio
@@ -229,8 +228,10 @@ Public Class usosRangoYear_AREA
       cmd.ExecuteNonQuery()
 
       Conexion.Close()
+      Exit Sub
 
 Errores:
+      Err.Raise(Err.Number, Err.Source, Err.Description)
    End Sub
 
    ''' <summary>

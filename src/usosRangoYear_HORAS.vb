@@ -95,7 +95,7 @@ Public Class usosRangoYear_HORAS
         ' inserted.
         meses_rec = Microsoft.VisualBasic.Left(meses, Len(meses) - 1)
 
-        cr.SetDatabaseLogon("SIDECU1", "<PASSWORD>")
+        cr.SetDatabaseLogon("SIDECU1", Clave("SIDECU1"))
 
         listados.rptViewer.ReportSource = cr
 

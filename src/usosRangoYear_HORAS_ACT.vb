@@ -151,7 +151,7 @@ Public Class usosRangoYear_HORAS_ACT
         ' button's Catch then reports it before anything is inserted.
         meses = enero & febrero & marzo & abril & mayo & junio & julio & agosto & septiembre & octubre & noviembre & diciembre
         meses_rec = Microsoft.VisualBasic.Left(meses, Len(meses) - 1)
-        miRpt.SetDatabaseLogon("MELNEREL1", "<DB_PASSWORD>")
+        miRpt.SetDatabaseLogon("MELNEREL1", Clave("MELNEREL1"))
 
         listados.rptViewer.ReportSource = miRpt
 

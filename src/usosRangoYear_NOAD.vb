@@ -68,7 +68,7 @@ Public Class usosRangoYear_NOAD
 
         Dim report As New ReportDocument
         report.Load(rptPath)
-        report.SetDatabaseLogon("SIDECU1", "<DB_PASSWORD>")
+        report.SetDatabaseLogon("SIDECU1", Clave("SIDECU1"))
 
         ' The report is attached before its rows exist. It reads the data only when the viewer is
         ' shown.

@@ -8,7 +8,7 @@ Public Class LoginTests
                    Dim ruta As String = IO.Path.Combine(Application.StartupPath, "GeSport.ini")
                    Dim original As String = IO.File.ReadAllText(ruta)
                    Try
-                       IO.File.WriteAllText(ruta, "[Impresoras]" & vbCrLf & "Instalacion=2" & vbCrLf & "Actividad=7" & vbCrLf)
+                       IO.File.WriteAllText(ruta, original.Replace("Instalacion=1", "Instalacion=2").Replace("Actividad=1", "Actividad=7"))
                        Accesos.gnINSTALACION = 0
                        Accesos.gnACTIVIDAD = 0
                        Dim app As New Global.USOS.My.MyApplication()
@@ -48,6 +48,29 @@ Public Class LoginTests
                    login.passTextBox.Text = clave
                    login.acptButton.PerformClick()
                    Assert.Equal(mensaje, login.textLabel.Text)
+                   Assert.True(login.Visible)
+                   login.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ALoginWithTheDatabaseDownShowsTheErrorAndStaysOpen()
+        Ui.Run(Sub()
+                   Dim servidor As String = Environment.GetEnvironmentVariable("USOS_DB_SERVER")
+                   Dim login As USOSLogIn = Global.USOS.My.MyProject.Forms.USOSLogIn
+                   login.Show()
+                   login.userTextBox.Text = "TECNICO"
+                   login.passTextBox.Text = "usos"
+                   Environment.SetEnvironmentVariable("USOS_DB_SERVER", "127.0.0.1:1")
+                   Try
+                       Using m As New Modales()
+                           login.acptButton.PerformClick()
+                           Assert.Single(m.Mensajes)
+                       End Using
+                   Finally
+                       Environment.SetEnvironmentVariable("USOS_DB_SERVER", servidor)
+                   End Try
+                   Assert.Equal("Nombre o contraseña incorrecto", login.textLabel.Text)
                    Assert.True(login.Visible)
                    login.Close()
                End Sub)

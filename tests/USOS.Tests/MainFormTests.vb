@@ -14,8 +14,9 @@ Public Class MainFormTests
                    Db.Uso(Hoy.AddHours(10.5), 12, 1, 0, 0)
                    Db.Uso(Hoy.AddMonths(-1), 29, 1, 5, 2010)
                    Db.Uso(Hoy.AddHours(9), 30, 2, 7, 2011)
+                   Db.Uso(Hoy.AddHours(7), 40, 1, 3, 2003)
                    Dim m As Modales = Ui.Sesion("TECNICO", Sub(main, mm)
-                                                               Assert.Equal({Dia(Hoy) & " 10:30:00 BAÑO PG 0 Sin monitor", Dia(Hoy) & " 8:00:00 SALA 10 ANA"}, Ui.Filas(main))
+                                                               Assert.Equal({Dia(Hoy) & " 10:30:00 BAÑO PG 0 Sin monitor", Dia(Hoy) & " 8:00:00 SALA 10 ANA", Dia(Hoy) & " 7:00:00 PILATES 3 "}, Ui.Filas(main))
                                                                Assert.True(Ui.Control(main, "crearButton").Enabled)
                                                                Assert.True(Ui.Control(main, "usosAreaButton").Visible)
                                                                CType(Ui.Control(main, "centroComboBox"), ComboBox).SelectedValue = 2
@@ -53,19 +54,22 @@ Public Class MainFormTests
                End Sub)
     End Sub
 
-    <Fact>
-    Public Sub AUserInTecAndAnotherGroupGetsBothLists()
+    ''' <summary>TEC with SALA gets both lists; a group outside the four (5) gets none.</summary>
+    <Theory>
+    <InlineData(2, 2)>
+    <InlineData(5, 0)>
+    Public Sub AUserGetsTheListOfEachOfTheirGroups(ByVal grupo As Integer, ByVal filas As Integer)
         Ui.Run(Sub()
                    Db.Limpiar()
                    Db.Ejecutar("DELETE FROM GRUPOUSOS WHERE CODUSUARIO = 90")
                    Db.Ejecutar("DELETE FROM USUARIOS WHERE CODUSUARIO = 90")
                    Db.Ejecutar("INSERT INTO USUARIOS VALUES (90, 'MIXTO', 'usos', 0)")
-                   Db.Ejecutar("INSERT INTO GRUPOUSOS VALUES (90, 1)")
-                   Db.Ejecutar("INSERT INTO GRUPOUSOS VALUES (90, 2)")
+                   If grupo <> 5 Then Db.Ejecutar("INSERT INTO GRUPOUSOS VALUES (90, 1)")
+                   Db.Ejecutar("INSERT INTO GRUPOUSOS VALUES (90, :g)", grupo)
                    Db.Uso(Hoy.AddHours(8), 29, 1, 0, 2010)
                    Db.Uso(Hoy.AddHours(9), 12, 1, 6, 2010)
                    Try
-                       Dim m As Modales = Ui.Sesion("MIXTO", Sub(main, mm) Assert.Equal(2, Ui.Filas(main).Count))
+                       Dim m As Modales = Ui.Sesion("MIXTO", Sub(main, mm) Assert.Equal(filas, Ui.Filas(main).Count))
                        Assert.All(m.Mensajes, Sub(t) Assert.Equal("Polideportivo Norte", t))
                    Finally
                        Db.Ejecutar("DELETE FROM GRUPOUSOS WHERE CODUSUARIO = 90")
@@ -83,9 +87,15 @@ Public Class MainFormTests
                                             CType(Ui.Control(main, "dateTimePicker2"), DateTimePicker).Value = Hoy.AddDays(-3).AddHours(11.25)
                                             CType(Ui.Control(main, "actividadComboBox"), ComboBox).SelectedValue = 40
                                             CType(Ui.Control(main, "monitorComboBox"), ComboBox).SelectedValue = 2010
+                                            Ui.Evento(main.refrescoTimer, "OnTick", EventArgs.Empty)
                                             Ui.Control(main, "asistenciaNumericTextBox").Text = "12"
                                             CType(Ui.Control(main, "crearButton"), Button).PerformClick()
                                             Assert.Equal(Dia(Hoy) & " 11:15:00 PILATES 12 ANA", Ui.Filas(main).Last())
+                                            ' The same uso again: the insert fails, the error is shown and nothing is added.
+                                            Dim mensajes As Integer = m.Mensajes.Count
+                                            CType(Ui.Control(main, "crearButton"), Button).PerformClick()
+                                            Assert.Equal(mensajes + 1, m.Mensajes.Count)
+                                            Assert.Single(Ui.Filas(main))
                                         End Sub)
                    Dim t As DataTable = Db.Tabla("SELECT FECHA, IDACTIV, CODINSTALACION, ASISTENCIA, IDMONITOR, CODUSUARIO, FECHAINTRO FROM USOS")
                    Assert.Equal(1, t.Rows.Count)
@@ -175,7 +185,9 @@ Public Class MainFormTests
                                                                                    Assert.False(Ui.Control(ed, "fechaDateTimePicker").Enabled)
                                                                                    Assert.False(Ui.Control(ed, "horaDateTimePicker").Enabled)
                                                                                    Ui.Control(ed, "asistenciaNumericTextBox").Text = ""
+                                                                                   Dim abiertas As Integer = Db.Abiertas()
                                                                                    CType(Ui.Control(ed, "aceptarButton"), Button).PerformClick()
+                                                                                   Assert.Equal(abiertas, Db.Abiertas())
                                                                                    ed.Close()
                                                                                End Sub)
                                                                Dim grid As DataGridView = CType(Ui.Control(main, "tablaDataGridView"), DataGridView)

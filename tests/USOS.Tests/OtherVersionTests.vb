@@ -71,18 +71,21 @@ Public Class OtherVersionTests
                End Sub)
     End Sub
 
-    <Fact>
-    Public Sub NoYearChosenOrNoMonthTickedStagesNothing()
+    <Theory>
+    <InlineData("usosRangoYear_AD", "ComboCambio", "aceptar_btn")>
+    <InlineData("usosRangoYear_AREA", "ComboAñoCambio", "BtnAceptar")>
+    Public Sub NoYearChosenOrNoMonthTickedSaysSoAndStagesNothing(ByVal pantalla As String, ByVal cambio As String, ByVal boton As String)
         Ui.Run(Sub()
                    Datos()
+                   Dim tipo As Type = GetType(MainForm).Assembly.GetType("USOS." & pantalla)
                    Dim sinAño As Informe = Informe.Ver(Sub(m)
-                                                           Dim f As New usosRangoYear_AD()
+                                                           Dim f As Form = CType(Activator.CreateInstance(tipo), Form)
                                                            f.Show()
-                                                           f.aceptar_btn.PerformClick()
+                                                           CType(Ui.Control(f, boton), Button).PerformClick()
                                                            f.Close()
                                                        End Sub)
                    Assert.Equal({"Debe de seleccionar el rango de años"}, sinAño.Mensajes)
-                   Dim sinMes As Informe = Comparar(New usosRangoYear_AD(), "ComboCambio", "aceptar_btn",
+                   Dim sinMes As Informe = Comparar(CType(Activator.CreateInstance(tipo), Form), cambio, boton,
                                                     Sub(f)
                                                         For i As Integer = 1 To 12
                                                             CType(Ui.Control(f, "CheckBox" & i), CheckBox).Checked = False

@@ -193,6 +193,16 @@ Public Module Db
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The database sessions of the program's user that are open: the closed ones wait in the pool,
+    ''' which is emptied first. The count takes in this query's own session.
+    ''' </summary>
+    Public Function Abiertas() As Integer
+        MySqlConnector.MySqlConnection.ClearAllPools()
+        Thread.Sleep(300)
+        Return CInt(Valor("SELECT COUNT(*) FROM information_schema.PROCESSLIST WHERE USER = SUBSTRING_INDEX(USER(), '@', 1)"))
+    End Function
+
     ''' <summary>Empties the tables that the tests fill; the seed stays.</summary>
     Public Sub Limpiar()
         Ejecutar("DELETE FROM USOS")
