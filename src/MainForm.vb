@@ -525,12 +525,12 @@ L0:     controlErrores(Err)
     ''' The interval is 30000 ms, so the grid and both combos are rebuilt every 30 seconds.
     ''' The activity and monitor chosen are kept. Clearing the rows drops the grid selection.
     ''' </summary>
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles refrescoTimer.Tick
+    Private Sub refrescoTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles refrescoTimer.Tick
         llenar_combo()
     End Sub
 
     'Abre la ventana de edición al hacer la doble pulsación. Igual que lo que hace Editarbuton por separado
-    Private Sub tablaDataGridView_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles tablaDataGridView.CellDoubleClick
+    Private Sub tablaDataGridView_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles tablaDataGridView.CellDoubleClick
         Dim fila As DataGridViewRow
         Dim formedi As USOS.Editar
         Dim actividad, monitor, asistencia, hora, fecha As String

@@ -156,7 +156,7 @@ L0:     MainForm.controlErrores(Err)
 
     End Function
 
-    Private Sub userTextBox_TextChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles userTextBox.KeyPress
+    Private Sub userTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles userTextBox.KeyPress
         Form_KeyPress(e.KeyChar)
     End Sub
 
@@ -168,7 +168,7 @@ L0:     MainForm.controlErrores(Err)
 
     End Sub
 
-    Private Sub passTextBox_TextChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles passTextBox.KeyPress
+    Private Sub passTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles passTextBox.KeyPress
         Form_KeyPress(e.KeyChar)
     End Sub
 

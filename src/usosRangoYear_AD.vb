@@ -43,14 +43,14 @@ Public Class usosRangoYear_AD
     End Sub
 
     'VARIABLE QUE GUARDA EL VALOR DEL AÑO A ELEGIR
-    Private Sub centroComboComparativa_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboAño.SelectedIndexChanged
+    Private Sub ComboAño_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboAño.SelectedIndexChanged
         ' Items are Integers added in Load, so ToString gives the plain year, e.g. "2014". While
         ' SelectedText is not empty, the previous value is kept.
         If String.IsNullOrEmpty(ComboAño.SelectedText) Then año_seleccionado = ComboAño.SelectedItem.ToString()
     End Sub
 
      'VARIABLE QUE GUARDA EL AÑO CON EL QUE HACER LA COMPARACION
-    Private Sub ComboAñoCambio_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboCambio.SelectedIndexChanged
+    Private Sub ComboCambio_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboCambio.SelectedIndexChanged
         ' Same rule as the main year combo: the field changes only while SelectedText is empty.
         If String.IsNullOrEmpty(ComboCambio.SelectedText) Then año_comparar = ComboCambio.SelectedItem.ToString()
     End Sub

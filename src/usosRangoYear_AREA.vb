@@ -44,7 +44,7 @@ Public Class usosRangoYear_AREA
       End Try
    End Sub
 
-   Private Sub centroComboComparativa_SelectedIndexChanged(ByVal sender As System.Object, _
+   Private Sub ComboAño_SelectedIndexChanged(ByVal sender As System.Object, _
                                                            ByVal e As System.EventArgs) _
                                                            Handles ComboAño.SelectedIndexChanged
       ' The year is copied from SelectedItem only when SelectedText is empty. Otherwise

@@ -56,7 +56,7 @@ Public Class usosRangoYear_HORAS
         End Try
     End Sub
 
-    Private Sub centroComboComparativa_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboAño.SelectedIndexChanged
+    Private Sub ComboAño_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboAño.SelectedIndexChanged
         ' Keeps the selected year as text for the pAnio bind.
         If String.IsNullOrEmpty(ComboAño.SelectedText) Then
             año_seleccionado = ComboAño.SelectedItem.ToString

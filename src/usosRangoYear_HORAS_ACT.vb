@@ -47,7 +47,7 @@ Public Class usosRangoYear_HORAS_ACT
             MsgBox(Err.Description, MsgBoxStyle.Critical, "Informe")
         End Try
     End Sub
-    Private Sub centroComboComparativa_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboAño.SelectedIndexChanged
+    Private Sub ComboAño_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboAño.SelectedIndexChanged
         ' año_seleccionado is set only here. It is pasted into the SQL both as a selected value
         ' and as part of the MMYYYY match, so it must hold the four-digit year.
         If String.IsNullOrEmpty(ComboAño.SelectedText) Then
@@ -312,7 +312,7 @@ Public Class usosRangoYear_HORAS_ACT
         Connection.Close()
     End Sub
 
-    Private Sub usosActHora_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub usosRangoYear_HORAS_ACT_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Setting Checked raises CheckedChanged, so every month field starts with its "n," value.
         ' Fields left unset are Nothing, which concatenates as an empty string.
         CheckBox1.Checked = True

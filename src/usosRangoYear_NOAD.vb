@@ -44,14 +44,14 @@ Public Class usosRangoYear_NOAD
             MsgBox(Err.Description, MsgBoxStyle.Critical, "Informe")
         End Try
     End Sub
-    Private Sub centroComboComparativa_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboAño.SelectedIndexChanged
+    Private Sub ComboAño_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboAño.SelectedIndexChanged
         ' The item is copied only when no text is highlighted in the edit box. The items are the
         ' Integers added in Load, so ToString yields plain year digits.
         If String.IsNullOrEmpty(Me.ComboAño.SelectedText) Then
             Me.año_seleccionado = ComboAño.SelectedItem.ToString()
         End If
     End Sub
-    Private Sub ComboAñoCambio_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboCambio.SelectedIndexChanged
+    Private Sub ComboCambio_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboCambio.SelectedIndexChanged
         ' Same rule as for ComboAño; año_comparar feeds the second half of the query.
         If String.IsNullOrEmpty(Me.ComboCambio.SelectedText) Then
             Me.año_comparar = ComboCambio.SelectedItem.ToString()
@@ -261,7 +261,7 @@ Public Class usosRangoYear_NOAD
         End If
     End Sub
 
-    Private Sub usosRangoYear_AD_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub usosRangoYear_NOAD_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Setting Checked raises each CheckedChanged handler, so all twelve month fields start
         ' filled and the default report covers the whole year.
         CheckBox1.Checked = True
