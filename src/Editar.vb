@@ -70,12 +70,12 @@ Public Class Editar
         objRow(0).Item("IDACTIV") = actividadComboBox.SelectedValue.ToString
         objRow(0).Item("CODINSTALACION") = Accesos.gnINSTALACION
         ' An empty attendance stops here, before the changes are sent to the database.
-        If (asistenciaNumericTextBox.Text.ToString = "") Then
+        If (asistenciaNumericTextBox.Text = "") Then
             MsgBox("Introduzca un numero en Asistencia.")
             DBACCESS.Close()
             Exit Sub
         End If
-        objRow(0).Item("ASISTENCIA") = asistenciaNumericTextBox.Text.ToString
+        objRow(0).Item("ASISTENCIA") = asistenciaNumericTextBox.Text
         objRow(0).Item("IDMONITOR") = monitorComboBox.SelectedValue.ToString
         objRow(0).Item("CODUSUARIO") = USOSLogIn.gnCODUSUARIO
         Dim insSQL As String

@@ -22,7 +22,7 @@ Public Class ImprimirEtiquetas
 
         ' Tags only this run's rows; the report filter and the delete below must use this same
         ' value.
-        codSesion = random_generator.Next().ToString
+        codSesion = random_generator.Next()
 
         cn = New OracleConnection(oradb)
         cn.Open()
@@ -39,7 +39,7 @@ Public Class ImprimirEtiquetas
         cmd.ExecuteNonQuery()
 
         ' Set before Refresh so the viewer shows only this session's rows.
-        objRpt.RecordSelectionFormula = "{LIST_ETIQUETAS.CODSESION} = " & codSesion.ToString
+        objRpt.RecordSelectionFormula = "{LIST_ETIQUETAS.CODSESION} = " & codSesion
         listados.rptViewer.Refresh()
         listados.ShowDialog()
 

@@ -165,7 +165,7 @@ Public Class MainForm
         ConUsos.Open()
         ' The fill gives NewRow the table schema and lets the command builder derive the INSERT
         ' from this single-table SELECT. It reads every Usos row of the centre.
-        sql = "SELECT * FROM Usos WHERE Codinstalacion = " & CType(gnINSTALACION, String)
+        sql = "SELECT * FROM Usos WHERE Codinstalacion = " & gnINSTALACION
         Dim cmd As New OracleCommand(sql, ConUsos)
         da = New OracleDataAdapter(cmd)
         ' The builder must exist before da.Update, because Update uses the InsertCommand the
@@ -187,11 +187,11 @@ Public Class MainForm
         newr("CODINSTALACION") = gnINSTALACION
         ' This check comes after the fill but before Rows.Add. Returning here leaves nothing
         ' queued for insertion.
-        If asistenciaNumericTextBox.Text.ToString = "" Then
+        If asistenciaNumericTextBox.Text = "" Then
             MsgBox("Introduzca el número de Asistencias.")
             Return
         End If
-        newr("ASISTENCIA") = asistenciaNumericTextBox.Text.ToString()
+        newr("ASISTENCIA") = asistenciaNumericTextBox.Text
         ' Choosing "Sin monitor" stores 0.
         newr("IDMONITOR") = monitorComboBox.SelectedValue.ToString()
         newr("CODUSUARIO") = USOSLogIn.gnCODUSUARIO
@@ -220,7 +220,7 @@ Public Class MainForm
         ' ItemArray(1) is the second column of the combo's query: Nombre for activities and Alias
         ' for monitors. This depends on the column order in those SELECTs.
         str1(2) = opcelecactiv.Row.ItemArray(1).ToString()
-        str1(3) = asistenciaNumericTextBox.Text.ToString()
+        str1(3) = asistenciaNumericTextBox.Text
         str1(4) = opcelecmonitor.Row.ItemArray(1).ToString()
         str1(5) = actividadComboBox.SelectedValue.ToString()
         str1(6) = monitorComboBox.SelectedValue.ToString()
@@ -269,7 +269,7 @@ L0:     controlErrores(Err)
         Dim codSesion As Integer
         Dim nums As System.Random = New System.Random()
         ' Random.Next returns a non-negative value below Int32.MaxValue.
-        codSesion = nums.Next().ToString
+        codSesion = nums.Next()
 
         Dim cmd2 As OracleCommand
         Dim didas As String
@@ -391,7 +391,7 @@ L0:     controlErrores(Err)
         Dim det As String
         Dim codSesion As Integer
         Dim nums As System.Random = New System.Random()
-        codSesion = nums.Next().ToString
+        codSesion = nums.Next()
         Dim cmd2 As OracleCommand
         Dim didas As String
         Dim reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument
@@ -565,7 +565,7 @@ L0:     controlErrores(Err)
         Dim det As String
         Dim codSesion As Integer
         Dim nums As System.Random = New System.Random()
-        codSesion = nums.Next().ToString
+        codSesion = nums.Next()
         Dim cmd2 As OracleCommand
         Dim didas As String
         Dim reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument
@@ -643,7 +643,7 @@ L0:     controlErrores(Err)
         Dim det As String
         Dim codSesion As Integer
         Dim nums As System.Random = New System.Random()
-        codSesion = nums.Next().ToString
+        codSesion = nums.Next()
         Dim cmd2 As OracleCommand
         Dim didas As String
         Dim reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument
@@ -743,7 +743,7 @@ L0:     controlErrores(Err)
 
         ConUsos = New Oracle.DataAccess.Client.OracleConnection(oradb)
         nums = New System.Random()
-        codSesion = nums.Next().ToString
+        codSesion = nums.Next()
 
         ConUsos.Open()
         ' Selection is placed right after "IDACTIV " as a ready-made comparison. Its text must be
@@ -835,7 +835,7 @@ L0:     controlErrores(Err)
 
         pDiscreteField2 = New ParameterField
         pDiscreteField2.ParameterFieldName = "pFechaIni"
-        dvalues2.Value = CType(fechaIni, String)
+        dvalues2.Value = fechaIni
         pDiscreteField2.CurrentValues.Add(dvalues2)
         pFields.Add(pDiscreteField2)
 

@@ -85,10 +85,9 @@ Public Class usosRangoYear_AD
         Dim codsesion As Integer
 
         Dim rnd As New Random
-        ' rnd.Next gives a non-negative Integer. The ToString result is converted straight back to
-        ' Integer. This code tags every row this run inserts, so the report and the delete only
-        ' touch this run's rows.
-        codsesion = rnd.Next.ToString()
+        ' rnd.Next gives a non-negative Integer. This code tags every row this run inserts, so the
+        ' report and the delete only touch this run's rows.
+        codsesion = rnd.Next()
 
         Dim connectiondb As OracleConnection
         connectiondb = New OracleConnection(Accesos.oradb)

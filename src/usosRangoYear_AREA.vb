@@ -97,10 +97,9 @@ Public Class usosRangoYear_AREA
       ' Generamos numero aleatorio
       Dim sesion As Integer
       Dim generador As New System.Random
-      ' Next() returns a non-negative Int32. The ToString result is converted back to Integer for
-      ' sesion. This number is written as CODSESION on every inserted row and is the only key used
-      ' to find those rows again.
-      sesion = generador.Next().ToString
+      ' Next() returns a non-negative Int32. This number is written as CODSESION on every inserted
+      ' row and is the only key used to find those rows again.
+      sesion = generador.Next()
 
       ''CONEXION
       Dim Conexion As New OracleConnection(oradb)

@@ -106,7 +106,7 @@ Public Class usosRangoYear_HORAS
         ' Random.Next gives 0 to Int32.MaxValue - 1. It becomes the CODSESION of every row this
         ' run inserts, the report's pCodSesion filter and the key of the later DELETE, so all
         ' three must use this same value.
-        valor_aleatorio1 = aleatorio.Next.ToString
+        valor_aleatorio1 = aleatorio.Next()
 
         'Nos conectamos con la base de datos Oracle
         Dim orclConex As New OracleConnection(oradb)

@@ -78,7 +78,7 @@ Public Class usosRangoYear_NOAD
         Dim nAleatorio As New Random
         ' Every row this run inserts is tagged with this non-negative random Int32. The report
         ' parameter and the final DELETE find this run's rows only by this value.
-        nSesion = CInt(nAleatorio.Next().ToString)
+        nSesion = nAleatorio.Next()
 
         Dim ora_dbConection As OracleConnection
         Dim comando As OracleCommand
