@@ -42,8 +42,6 @@ Public Class MainForm
         sql = "SELECT CODINSTALACION, NOMBRE FROM INSTALACIONES WHERE CODINSTALACION IN (" & csql & _
          ") OR CODINSTALACION=" & gnINSTALACION
 
-        ta_centros = New DataTable
-
         ta_centros = USOSLogIn.ConsultaSQL(sql)
         centroComboBox.DataSource = ta_centros
         centroComboBox.DisplayMember = "NOMBRE"
@@ -359,7 +357,6 @@ L0:     controlErrores(Err)
         pFields = New ParameterFields
         dvalues = New ParameterDiscreteValue
 
-        pDiscreteFields = New ParameterField
         ' This name must match the parameter defined in the .rpt file.
         pDiscreteFields.ParameterFieldName = "pCodSesion"
         dvalues.Value = codSesion
@@ -448,7 +445,6 @@ L0:     controlErrores(Err)
         pDiscreteFields = New ParameterField
         pFields = New ParameterFields
         dvalues = New ParameterDiscreteValue
-        pDiscreteFields = New ParameterField
         pDiscreteFields.ParameterFieldName = "pCodSesion"
         dvalues.Value = codSesion
         pDiscreteFields.CurrentValues.Add(dvalues)
@@ -622,7 +618,6 @@ L0:     controlErrores(Err)
         pDiscreteFields = New ParameterField
         pFields = New ParameterFields
         dvalues = New ParameterDiscreteValue
-        pDiscreteFields = New ParameterField
         pDiscreteFields.ParameterFieldName = "pCodSesion"
         dvalues.Value = codSesion
         pDiscreteFields.CurrentValues.Add(dvalues)
@@ -681,7 +676,6 @@ L0:     controlErrores(Err)
         pDiscreteFields = New ParameterField
         pFields = New ParameterFields
         dvalues = New ParameterDiscreteValue
-        pDiscreteFields = New ParameterField
         pDiscreteFields.ParameterFieldName = "pCodSesion"
         dvalues.Value = codSesion
         pDiscreteFields.CurrentValues.Add(dvalues)
@@ -786,7 +780,6 @@ L0:     controlErrores(Err)
         pDiscreteFields = New ParameterField
         pFields = New ParameterFields
         dvalues = New ParameterDiscreteValue
-        pDiscreteFields = New ParameterField
         pDiscreteFields.ParameterFieldName = "pCodSesion"
         dvalues.Value = codSesion
         pDiscreteFields.CurrentValues.Add(dvalues)
@@ -827,19 +820,16 @@ L0:     controlErrores(Err)
         Dim dvalues2 As New ParameterDiscreteValue
         Dim dvalues3 As New ParameterDiscreteValue
 
-        pDiscreteField1 = New ParameterField
         pDiscreteField1.ParameterFieldName = "pCodInstalacion"
         dvalues.Value = gnINSTALACION
         pDiscreteField1.CurrentValues.Add(dvalues)
         pFields.Add(pDiscreteField1)
 
-        pDiscreteField2 = New ParameterField
         pDiscreteField2.ParameterFieldName = "pFechaIni"
         dvalues2.Value = fechaIni
         pDiscreteField2.CurrentValues.Add(dvalues2)
         pFields.Add(pDiscreteField2)
 
-        pDiscreteField3 = New ParameterField
         pDiscreteField3.ParameterFieldName = "pFechaFin"
         dvalues3.Value = fechaFin
         pDiscreteField3.CurrentValues.Add(dvalues3)

@@ -138,7 +138,6 @@ Public Class usosRangoYear_AD
 
         Dim value As New CrystalDecisions.Shared.ParameterDiscreteValue
 
-        param = New CrystalDecisions.Shared.ParameterField
         param.ParameterFieldName = "pCodSesion"
 
         ' The value must be the same code written into CODSESION above, or the report finds none

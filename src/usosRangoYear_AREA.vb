@@ -206,7 +206,6 @@ Public Class usosRangoYear_AREA
       Dim parameterDiscreteValue As New CrystalDecisions.Shared.ParameterDiscreteValue
 
       '     para pasar los parametros a cristal
-      parameterField = New CrystalDecisions.Shared.ParameterField()
       ' This name must match the parameter defined in usosArea.rpt. Its value is the CODSESION
       ' given to this run's rows.
       parameterField.ParameterFieldName = "pCodSesion"

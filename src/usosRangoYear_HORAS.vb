@@ -175,13 +175,9 @@ Public Class usosRangoYear_HORAS
         "UNION " & _
         "SELECT U.IDACTIV, CODINSTALACION, :pSesion AS CODSESION, TO_CHAR(FECHA, 'HH24') AS NOMBRE, '12' AS MES, TIPO, -1*(SUM(ASISTENCIA)) AS ASISTENCIA ,:pAnioComp AS AÑO  FROM USOS U, ACTIVIDADES A WHERE U.IDACTIV = A.ID AND CODINSTALACION = :pInst AND TO_CHAR(FECHA,'MMYYYY')='12' || :pAnioComp GROUP BY U.IDACTIV, CODINSTALACION, TO_CHAR(FECHA, 'HH24'), TIPO)WHERE MES IN (" & meses_rec & ") "
 
-        Dim conSQLZ As String
-
         ' The column list must follow the order of the SELECT list in conSQL: IDACTIV,
         ' CODINSTALACION, CODSESION, NOMBRE, MES, TIPO, ASISTENCIA, AÑO.
-        conSQLZ = "INSERT INTO SIDECU1.LISUSOSACT (IDACTIV, CODINSTALACION, CODSESION, NOMBRE, MES, TIPO, ASISTENCIA, AÑO) (" & conSQL & ")"
-
-        orclSQL = conSQLZ
+        orclSQL = "INSERT INTO SIDECU1.LISUSOSACT (IDACTIV, CODINSTALACION, CODSESION, NOMBRE, MES, TIPO, ASISTENCIA, AÑO) (" & conSQL & ")"
 
         orclCmd = New OracleCommand(orclSQL, orclConex)
         ' The statement uses :pAnio, :pAnioComp, :pSesion and :pInst many times each and out of
@@ -206,9 +202,6 @@ Public Class usosRangoYear_HORAS
         'Se declara un objeto para los posibles/un Valores que toma el Parametro 
         Dim YY_val As New ParameterDiscreteValue
 
-        'Se inician 
-        YY_field = New ParameterField
-
         'Se le asigna el nombre del parametro 
         YY_field.ParameterFieldName = "pCodSesion"
 
@@ -228,13 +221,9 @@ Public Class usosRangoYear_HORAS
         ' reads them, so the DELETE must stay after this call.
         listados.ShowDialog()
 
-        Dim conSQLBORRADO As String
-
         ' Removes only the rows tagged with this run's session value, leaving rows from other runs
         ' in place.
-        conSQLBORRADO = "DELETE FROM LISUSOSACT WHERE CODSESION = :pSesion"
-
-        orclSQL = conSQLBORRADO
+        orclSQL = "DELETE FROM LISUSOSACT WHERE CODSESION = :pSesion"
 
         orclCmd = New OracleCommand(orclSQL, orclConex)
         orclCmd.BindByName = True

@@ -289,12 +289,10 @@ Public Class usosRangoYear_HORAS_ACT
         Dim sessionDiscreteValue As New CrystalDecisions.Shared.ParameterDiscreteValue
         Dim actividadDiscreteValue As New CrystalDecisions.Shared.ParameterDiscreteValue
         Dim sesion_variable As String
-        pCodSesionCampo = New CrystalDecisions.Shared.ParameterField
         pCodSesionCampo.ParameterFieldName = "pCodSesion"
         sessionDiscreteValue.Value = numerodeSesion
         pCodSesionCampo.CurrentValues.Add(sessionDiscreteValue)
         collection.Add(pCodSesionCampo)
-        mirpt_actividad = New CrystalDecisions.Shared.ParameterField
         mirpt_actividad.ParameterFieldName = "pActividad"
         ' The report receives the display name of the selected entry, which is "AD" for entry 0.
         actividadDiscreteValue.Value = Me.collection(Me.ComboBox.SelectedIndex).actividad

@@ -153,7 +153,6 @@ Public Class usosRangoYear_NOAD
         Dim parameterFields As New ParameterFields
         Dim parameterDiscreteValue1 As New ParameterDiscreteValue()
 
-        parameterField = New ParameterField()
         ' This name must match the parameter defined in usosActividadNoDirigida.rpt.
         parameterField.ParameterFieldName = "pCodSesion"
         parameterDiscreteValue1.Value = nSesion
