@@ -136,8 +136,8 @@ Public Class MainForm
             filasActividad = ta_actividad.Select("id = " + dr("IDACTIV").ToString)
             ' The array order must match the grid's column order: fecha, hora, actividad,
             ' asistencia, monitor, idactiv, idmonitor. The last two columns are hidden.
-            Dim str1() As String = {linea(0), linea(1), filasActividad(0)("Nombre").ToString, dr("ASISTENCIA").ToString, If(filasMonitor.Length > 0, filasMonitor(0)("Alias").ToString, ""), dr("IDACTIV").ToString, dr("IDMONITOR").ToString}
-            tablaDataGridView.Rows.Add(str1)
+            Dim celdas() As String = {linea(0), linea(1), filasActividad(0)("Nombre").ToString, dr("ASISTENCIA").ToString, If(filasMonitor.Length > 0, filasMonitor(0)("Alias").ToString, ""), dr("IDACTIV").ToString, dr("IDMONITOR").ToString}
+            tablaDataGridView.Rows.Add(celdas)
         Next
     End Sub
 
@@ -211,20 +211,20 @@ Public Class MainForm
         Dim opcelecmonitor As DataRowView
         opcelecactiv = CType(actividadComboBox.SelectedItem, DataRowView)
         opcelecmonitor = CType(monitorComboBox.SelectedItem, DataRowView)
-        ' Dim str1(6) gives seven elements, 0 to 6, one per grid column.
-        Dim str1(6) As String
-        str1(0) = dateTimePicker1.Value.ToString("dd/MM/yyyy")
-        str1(1) = dateTimePicker2.Value.ToString("HH:mm:ss")
+        ' Dim celdas(6) gives seven elements, 0 to 6, one per grid column.
+        Dim celdas(6) As String
+        celdas(0) = dateTimePicker1.Value.ToString("dd/MM/yyyy")
+        celdas(1) = dateTimePicker2.Value.ToString("HH:mm:ss")
         ' ItemArray(1) is the second column of the combo's query: Nombre for activities and Alias
         ' for monitors. This depends on the column order in those SELECTs.
-        str1(2) = opcelecactiv.Row.ItemArray(1).ToString()
-        str1(3) = asistenciaNumericTextBox.Text
-        str1(4) = opcelecmonitor.Row.ItemArray(1).ToString()
-        str1(5) = actividadComboBox.SelectedValue.ToString()
-        str1(6) = monitorComboBox.SelectedValue.ToString()
+        celdas(2) = opcelecactiv.Row.ItemArray(1).ToString()
+        celdas(3) = asistenciaNumericTextBox.Text
+        celdas(4) = opcelecmonitor.Row.ItemArray(1).ToString()
+        celdas(5) = actividadComboBox.SelectedValue.ToString()
+        celdas(6) = monitorComboBox.SelectedValue.ToString()
         ' The new entry is appended locally rather than reloaded. It is only re-read from the
         ' database on the next refill.
-        tablaDataGridView.Rows.Add(str1)
+        tablaDataGridView.Rows.Add(celdas)
         ConUsos.Close()
         Exit Sub
 L0:     controlErrores(Err)
@@ -270,7 +270,7 @@ L0:     controlErrores(Err)
         codSesion = nums.Next()
 
         Dim cmd2 As OracleCommand
-        Dim didas As String
+        Dim sqlBorrado As String
         Dim reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim dvalues As ParameterDiscreteValue
         Dim pDiscreteFields As ParameterField
@@ -370,8 +370,8 @@ L0:     controlErrores(Err)
         listados.ShowDialog()
 
         'La 'desconexion', realmente seria el borrado de la tabla.
-        didas = "DELETE FROM LISUSOSACT WHERE CODSESION = " & codSesion
-        cmd2 = New OracleCommand(didas, ConUsos)
+        sqlBorrado = "DELETE FROM LISUSOSACT WHERE CODSESION = " & codSesion
+        cmd2 = New OracleCommand(sqlBorrado, ConUsos)
         cmd2.ExecuteNonQuery()
         ConUsos.Close()
 
@@ -390,7 +390,7 @@ L0:     controlErrores(Err)
         Dim nums As System.Random = New System.Random()
         codSesion = nums.Next()
         Dim cmd2 As OracleCommand
-        Dim didas As String
+        Dim sqlBorrado As String
         Dim reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim dvalues As ParameterDiscreteValue
         Dim pDiscreteFields As ParameterField
@@ -453,8 +453,8 @@ L0:     controlErrores(Err)
         listados.rptViewer.Refresh()
         listados.ShowDialog()
 
-        didas = "DELETE FROM LISUSOSACT WHERE CODSESION = " & codSesion
-        cmd2 = New OracleCommand(didas, ConUsos)
+        sqlBorrado = "DELETE FROM LISUSOSACT WHERE CODSESION = " & codSesion
+        cmd2 = New OracleCommand(sqlBorrado, ConUsos)
         cmd2.ExecuteNonQuery()
         ConUsos.Close()
     End Sub
@@ -563,7 +563,7 @@ L0:     controlErrores(Err)
         Dim nums As System.Random = New System.Random()
         codSesion = nums.Next()
         Dim cmd2 As OracleCommand
-        Dim didas As String
+        Dim sqlBorrado As String
         Dim reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim dvalues As ParameterDiscreteValue
         Dim pDiscreteFields As ParameterField
@@ -626,8 +626,8 @@ L0:     controlErrores(Err)
         listados.rptViewer.Refresh()
         listados.ShowDialog()
 
-        didas = "DELETE FROM LISUSOSACT WHERE CODSESION = " & codSesion
-        cmd2 = New OracleCommand(didas, ConUsos)
+        sqlBorrado = "DELETE FROM LISUSOSACT WHERE CODSESION = " & codSesion
+        cmd2 = New OracleCommand(sqlBorrado, ConUsos)
         cmd2.ExecuteNonQuery()
         ConUsos.Close()
     End Sub
@@ -640,7 +640,7 @@ L0:     controlErrores(Err)
         Dim nums As System.Random = New System.Random()
         codSesion = nums.Next()
         Dim cmd2 As OracleCommand
-        Dim didas As String
+        Dim sqlBorrado As String
         Dim reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim dvalues As ParameterDiscreteValue
         Dim pDiscreteFields As ParameterField
@@ -684,8 +684,8 @@ L0:     controlErrores(Err)
         listados.rptViewer.Refresh()
         listados.ShowDialog()
 
-        didas = "DELETE FROM LISUSOSACT WHERE CODSESION = " & codSesion
-        cmd2 = New OracleCommand(didas, ConUsos)
+        sqlBorrado = "DELETE FROM LISUSOSACT WHERE CODSESION = " & codSesion
+        cmd2 = New OracleCommand(sqlBorrado, ConUsos)
         cmd2.ExecuteNonQuery()
         ConUsos.Close()
     End Sub
@@ -702,32 +702,32 @@ L0:     controlErrores(Err)
         Dim codSesion As Integer
         Dim nums As System.Random
         Dim cmd2 As OracleCommand
-        Dim didas As String
+        Dim sqlBorrado As String
         Dim reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim dvalues As ParameterDiscreteValue
         Dim pDiscreteFields As ParameterField
         Dim pFields As ParameterFields
-        Dim Selection, Selection2 As String
+        Dim Selection, rutaInforme As String
 
         ' Each case gives an IDACTIV condition and its report file. The ids are the same sets that
         ' llenar_combo filters by group. "AD" excludes only 29, 12, 13 and 30, so it includes 16.
         Select Case actividad
             Case "SALA"
                 Selection = "=29"
-                Selection2 = Application.StartupPath & "\RPT\usosSala.rpt"
+                rutaInforme = Application.StartupPath & "\RPT\usosSala.rpt"
                 'GRUPO 16 NO HAY MONITOR PARA SALA
             Case "BAÑO PG"
                 Selection = "=12"
-                Selection2 = Application.StartupPath & "\RPT\usosPG.rpt"
+                rutaInforme = Application.StartupPath & "\RPT\usosPG.rpt"
             Case "BAÑO PP"
                 Selection = "=13"
-                Selection2 = Application.StartupPath & "\RPT\usosPP.rpt"
+                rutaInforme = Application.StartupPath & "\RPT\usosPP.rpt"
             Case "SPA"
                 Selection = "=30"
-                Selection2 = Application.StartupPath & "\RPT\usosSpa.rpt"
+                rutaInforme = Application.StartupPath & "\RPT\usosSpa.rpt"
             Case "AD"
                 Selection = "NOT IN (29,12,13,30)"
-                Selection2 = Application.StartupPath & "\RPT\usosAD.rpt"
+                rutaInforme = Application.StartupPath & "\RPT\usosAD.rpt"
             ' Unknown text shows the message and exits before any connection is opened.
             Case Else
                 MsgBox("ERROR: Error al generar el análisis de usos de las actividades.")
@@ -773,7 +773,7 @@ L0:     controlErrores(Err)
         cmd2.ExecuteNonQuery()
 
         reporte = New CrystalDecisions.CrystalReports.Engine.ReportDocument
-        reporte.Load(Selection2)
+        reporte.Load(rutaInforme)
         reporte.SetDatabaseLogon("SIDECU1", Clave("SIDECU1"))
         listados.rptViewer.ReportSource = reporte
 
@@ -788,8 +788,8 @@ L0:     controlErrores(Err)
         listados.rptViewer.Refresh()
         listados.ShowDialog()
 
-        didas = "DELETE FROM LISUSOSACT WHERE CODSESION = " & codSesion
-        cmd2 = New OracleCommand(didas, ConUsos)
+        sqlBorrado = "DELETE FROM LISUSOSACT WHERE CODSESION = " & codSesion
+        cmd2 = New OracleCommand(sqlBorrado, ConUsos)
         cmd2.ExecuteNonQuery()
         ConUsos.Close()
     End Sub
@@ -804,11 +804,11 @@ L0:     controlErrores(Err)
     ''' report expects.
     ''' </summary>
     Public Sub usosRangoFecha(ByVal fechaIni As String, ByVal fechaFin As String)
-        Dim Selection As String = Application.StartupPath & "\RPT\usosActFecha2Fecha.rpt"
+        Dim rutaInforme As String = Application.StartupPath & "\RPT\usosActFecha2Fecha.rpt"
         Dim reporte As CrystalDecisions.CrystalReports.Engine.ReportDocument
         reporte = New CrystalDecisions.CrystalReports.Engine.ReportDocument()
 
-        reporte.Load(Selection)
+        reporte.Load(rutaInforme)
         reporte.SetDatabaseLogon("SIDECU1", Clave("SIDECU1"))
         listados.rptViewer.ReportSource = reporte
 

@@ -80,11 +80,11 @@ Public Class usosRangoYear_HORAS
         'para nuestro proyecto en árbol, si se desea HARDCODEAR hay que establecer justo
         'los datos de conexión que se desea (USR/PWD)
 
-        Dim patch As String = Application.StartupPath + "\RPT\usosFranjaHoraria.rpt"
+        Dim rptPath As String = Application.StartupPath + "\RPT\usosFranjaHoraria.rpt"
         Dim cr As New ReportDocument
         ' Loaded from the RPT folder under the startup path; a missing file throws here, before
         ' any database work.
-        cr.Load(patch)
+        cr.Load(rptPath)
 
         'ANALIZAMOS LOS MESES QUE SE HAN SELECCIONADO PARA SU VISUALIZACIÓN
 
@@ -194,28 +194,28 @@ Public Class usosRangoYear_HORAS
         orclCmd.ExecuteNonQuery()
 
         'Se declara un Objeto para el parametro de la tabla 
-        Dim YY_field As New ParameterField
+        Dim parameterField As New ParameterField
 
         'Se declara un objeto para el/los valores del parametro 
-        Dim YY_values As New ParameterFields
+        Dim parameterFields As New ParameterFields
 
         'Se declara un objeto para los posibles/un Valores que toma el Parametro 
-        Dim YY_val As New ParameterDiscreteValue
+        Dim parameterDiscreteValue As New ParameterDiscreteValue
 
         'Se le asigna el nombre del parametro 
-        YY_field.ParameterFieldName = "pCodSesion"
+        parameterField.ParameterFieldName = "pCodSesion"
 
         'Se le asigna el valor a buscar 
-        YY_val.Value = valor_aleatorio1
+        parameterDiscreteValue.Value = valor_aleatorio1
 
         'Se añade al objeto de valores del Parametro 
-        YY_field.CurrentValues.Add(YY_val)
+        parameterField.CurrentValues.Add(parameterDiscreteValue)
 
         'Se añaden a la coleccion 
-        YY_values.Add(YY_field)
+        parameterFields.Add(parameterField)
 
         'Se le dice donde debe cargar el valor de la coleccion 
-        listados.rptViewer.ParameterFieldInfo = YY_values
+        listados.rptViewer.ParameterFieldInfo = parameterFields
 
         ' Blocks until the viewer is closed. The temporary rows have to exist while the report
         ' reads them, so the DELETE must stay after this call.

@@ -8,7 +8,7 @@ Public Class usosRangoYear_HORAS_ACT
         Dim actividad As String
     End Structure
     Private collection() As TipoCombobox
-    Private idActivididad As Integer
+    Private idActividad As Integer
     Public año_seleccionado As String
     Public año_comparar As String
     Public meses_rec As String
@@ -120,7 +120,7 @@ Public Class usosRangoYear_HORAS_ACT
         mensaje = "Delegacion: "
         If tipo >= 0 Then
             ' SelectedIndex is -1 when the combo has no selection, so the lookup is guarded.
-            idActivididad = collection(tipo).codActividad
+            idActividad = collection(tipo).codActividad
         End If
     End Sub
     ''' <summary>
@@ -167,7 +167,7 @@ Public Class usosRangoYear_HORAS_ACT
 
         Connection.Open()
         Dim sqlInsert As String
-        Dim sqlInsert_enero As String
+        Dim sqlSelect As String
         ' Each year's half is a UNION of twelve per-month selects, grouped by activity, facility,
         ' hour of FECHA ('00' to '23', stored as NOMBRE) and TIPO. The outer WHERE MES IN filters
         ' on the month number; DECODE then turns that number into the month name that is written
@@ -175,7 +175,7 @@ Public Class usosRangoYear_HORAS_ACT
         ' by the year string from the combo. Comparison-year sums are negated, so an hour with 120
         ' in that year is staged as -120. Both years share the ASISTENCIA column and are told
         ' apart by AÑO and by sign.
-        sqlInsert_enero = "Select IDACTIV,CODINSTALACION,CODSESION,NOMBRE,DECODE(MES,'1','ENERO','2','FEBRERO','3','MARZO','4','ABRIL','5','MAYO','6','JUNIO','7','JULIO','8','AGOSTO','9','SEPTIEMBRE','10','OCTUBRE','11','NOVIEMBRE','12','DICIEMBRE') AS MES,TIPO,ASISTENCIA,AÑO FROM (SELECT U.IDACTIV, CODINSTALACION, " & numerodeSesion _
+        sqlSelect = "Select IDACTIV,CODINSTALACION,CODSESION,NOMBRE,DECODE(MES,'1','ENERO','2','FEBRERO','3','MARZO','4','ABRIL','5','MAYO','6','JUNIO','7','JULIO','8','AGOSTO','9','SEPTIEMBRE','10','OCTUBRE','11','NOVIEMBRE','12','DICIEMBRE') AS MES,TIPO,ASISTENCIA,AÑO FROM (SELECT U.IDACTIV, CODINSTALACION, " & numerodeSesion _
 & " AS CODSESION, TO_CHAR(FECHA, 'HH24') AS NOMBRE, '1' AS MES, TIPO, SUM(ASISTENCIA) AS ASISTENCIA," & año_seleccionado & " AS AÑO " _
 & " FROM USOS U, ACTIVIDADES A " _
 & " WHERE U.IDACTIV = A.ID AND CODINSTALACION = " & gnINSTALACION & " AND TO_CHAR(FECHA,'MMYYYY')='01" & año_seleccionado & "' AND U.IDACTIV " & str_actividad _
@@ -277,7 +277,7 @@ Public Class usosRangoYear_HORAS_ACT
 
         ' The column list must follow the SELECT's column order: IDACTIV, CODINSTALACION,
         ' CODSESION, NOMBRE, MES, TIPO, ASISTENCIA, AÑO.
-        sqlInsert = "INSERT INTO MELNEREL1.LISUSOSACT (IDACTIV, CODINSTALACION, CODSESION, NOMBRE, MES, TIPO, ASISTENCIA, AÑO) (" & sqlInsert_enero & ")"
+        sqlInsert = "INSERT INTO MELNEREL1.LISUSOSACT (IDACTIV, CODINSTALACION, CODSESION, NOMBRE, MES, TIPO, ASISTENCIA, AÑO) (" & sqlSelect & ")"
         Dim SQLInsertcmd As New Oracle.DataAccess.Client.OracleCommand(sqlInsert, Connection)
         SQLInsertcmd.ExecuteNonQuery()
 
@@ -288,7 +288,7 @@ Public Class usosRangoYear_HORAS_ACT
         Dim collection As New CrystalDecisions.Shared.ParameterFields
         Dim sessionDiscreteValue As New CrystalDecisions.Shared.ParameterDiscreteValue
         Dim actividadDiscreteValue As New CrystalDecisions.Shared.ParameterDiscreteValue
-        Dim sesion_variable As String
+        Dim sqlDelete As String
         pCodSesionCampo.ParameterFieldName = "pCodSesion"
         sessionDiscreteValue.Value = numerodeSesion
         pCodSesionCampo.CurrentValues.Add(sessionDiscreteValue)
@@ -304,8 +304,8 @@ Public Class usosRangoYear_HORAS_ACT
         listados.ShowDialog()
 
         ' Removes only this session's rows from the staging table.
-        sesion_variable = "DELETE FROM LISUSOSACT WHERE CODSESION = " & numerodeSesion
-        SQLInsertcmd = New Oracle.DataAccess.Client.OracleCommand(sesion_variable, Connection)
+        sqlDelete = "DELETE FROM LISUSOSACT WHERE CODSESION = " & numerodeSesion
+        SQLInsertcmd = New Oracle.DataAccess.Client.OracleCommand(sqlDelete, Connection)
         SQLInsertcmd.ExecuteNonQuery()
         Connection.Close()
     End Sub
@@ -335,7 +335,7 @@ Public Class usosRangoYear_HORAS_ACT
         ComboAñoCambio.Items.Add(Year(Now) - 2)
         ComboAñoCambio.Items.Add(Year(Now) - 1)
         ComboAñoCambio.Items.Add(Year(Now))
-        ' Activities are loaded last. Selecting entry 0 sets idActivididad through
+        ' Activities are loaded last. Selecting entry 0 sets idActividad through
         ' Combobox_SelectedIndexChanged.
         cargar_cbo_actividades()     'Se carga combo de actividades
     End Sub
