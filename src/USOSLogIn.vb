@@ -162,7 +162,7 @@ L0:     MainForm.controlErrores(Err)
 
     Private Sub Form_KeyPress(ByVal KeyAscii As String)
 
-        If KeyAscii = Chr(13) Then
+        If KeyAscii = Chr(Keys.Enter) Then
             Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
 
