@@ -283,22 +283,20 @@ Public Class usosRangoYear_HORAS_ACT
 
         Dim pCodSesionCampo As New CrystalDecisions.Shared.ParameterField
         Dim mirpt_actividad As New CrystalDecisions.Shared.ParameterField
-        ' This local collection shadows the field of the same name; Me.collection on the following
-        ' lines is still the activity array.
-        Dim collection As New CrystalDecisions.Shared.ParameterFields
+        Dim parametros As New CrystalDecisions.Shared.ParameterFields
         Dim sessionDiscreteValue As New CrystalDecisions.Shared.ParameterDiscreteValue
         Dim actividadDiscreteValue As New CrystalDecisions.Shared.ParameterDiscreteValue
         Dim sqlDelete As String
         pCodSesionCampo.ParameterFieldName = "pCodSesion"
         sessionDiscreteValue.Value = numerodeSesion
         pCodSesionCampo.CurrentValues.Add(sessionDiscreteValue)
-        collection.Add(pCodSesionCampo)
+        parametros.Add(pCodSesionCampo)
         mirpt_actividad.ParameterFieldName = "pActividad"
         ' The report receives the display name of the selected entry, which is "AD" for entry 0.
         actividadDiscreteValue.Value = Me.collection(Me.ComboBox.SelectedIndex).actividad
         mirpt_actividad.CurrentValues.Add(actividadDiscreteValue)
-        collection.Add(mirpt_actividad)
-        listados.rptViewer.ParameterFieldInfo = collection
+        parametros.Add(mirpt_actividad)
+        listados.rptViewer.ParameterFieldInfo = parametros
         ' ShowDialog blocks until the viewer closes. The staged rows therefore exist for the whole
         ' time the report is open and are removed only afterwards.
         listados.ShowDialog()
